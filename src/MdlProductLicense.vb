@@ -88,13 +88,13 @@ Module MdlProductLicense
 
                     'More settings are done in the library
                     'Not visible on user interface
+                    If .FolderAlleUserSettings = String.Empty Then .FolderAlleUserSettings = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData).ToString & "\Contoso\"
                     OutPath = .FolderAlleUserSettings
                     ' OutPath is made to end with "\" so that file names can be appended to it.
                     If Not OutPath.EndsWith("\") Then OutPath += "\"
                     .CodeKeyForReadLicenseOrLicenseRequest = 100
                     .ApplicationPath = Application.StartupPath
                     If Not .ApplicationPath.EndsWith("\") Then .ApplicationPath += "\"
-                    If .FolderAlleUserSettings = String.Empty Then .FolderAlleUserSettings = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData).ToString & "\Contoso\"
 
                     'Get all texts from the function below -> GetLangList
                     'Necessary to set all texts in English or German

@@ -26,15 +26,17 @@ Public Class LicenseCheckRuns
         Dim exe = GetType(MdlProductLicense).Assembly.Location
         Using program = Process.Start(New ProcessStartInfo("mono", $"""{exe}"" ""{argument}""") With {.UseShellExecute = False})
             Dim deadline = Date.Now.AddSeconds(20)
-            Do Until Xdotool($"search --name ^{window}$") OrElse Date.Now > deadline
+            Dim shown As Boolean
+            Do Until shown OrElse Date.Now > deadline
                 Threading.Thread.Sleep(200)
+                shown = Xdotool($"search --name ^{window}$")
             Loop
             Threading.Thread.Sleep(500)
             If typed IsNot Nothing Then Xdotool($"type ""{typed}""")
             Xdotool("key Return")
             Dim ended = program.WaitForExit(20000)
             If Not ended Then program.Kill()
-            Assert.True(Date.Now <= deadline, $"no window {window}")
+            Assert.True(shown, $"no window {window}")
             Assert.True(ended, "LicenseCheck did not end")
         End Using
     End Sub
@@ -71,6 +73,15 @@ Public Class LicenseCheckRuns
         StartMeasuringProgram()
         Run($"5|R|Title|25|request.dat|{Folder}|de|False", "Lizenzanfrage", "Contoso GmbH")
         Assert.Contains("CompanyName=Contoso GmbH", File.ReadAllLines(Folder & "request.dat"))
+    End Sub
+
+    <Fact>
+    Public Sub AnEmptySettingsFolderWritesIntoTheDefaultFolder()
+        Dim defaultFile = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "Contoso", "AusgangParameter.liz")
+        If File.Exists(defaultFile) Then File.Delete(defaultFile)
+        StartMeasuringProgram()
+        Run("5|C|Title|25|PCDKP_NET_license.dat||en|False", "Title")
+        Assert.Equal(Enumerable.Repeat("False", 10), File.ReadAllLines(defaultFile))
     End Sub
 
     <Fact>
