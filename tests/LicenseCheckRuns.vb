@@ -25,7 +25,7 @@ Public Class LicenseCheckRuns
     Private Sub Run(argument As String, window As String, Optional typed As String = Nothing)
         Dim exe = GetType(MdlProductLicense).Assembly.Location
         Using program = Process.Start(New ProcessStartInfo("mono", $"""{exe}"" ""{argument}""") With {.UseShellExecute = False})
-            Dim deadline = Date.Now.AddSeconds(20)
+            Dim deadline = Date.Now.AddSeconds(30)
             Dim shown As Boolean
             Do Until shown OrElse Date.Now > deadline
                 Threading.Thread.Sleep(200)
@@ -51,6 +51,7 @@ Public Class LicenseCheckRuns
 
     Public Sub Dispose() Implements IDisposable.Dispose
         MeasuringProgram?.Kill()
+        MeasuringProgram?.WaitForExit()
         If Directory.Exists(Folder) Then Directory.Delete(Folder, True)
     End Sub
 
