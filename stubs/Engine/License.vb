@@ -106,8 +106,8 @@ Public Class License
                            entries.Add(New KeyValuePair(Of String, Control)(name, field))
                        End Sub
         Dim company As New TextBox With {.Width = 300}
-        Dim create As New Button With {.Text = t.LicenseRequest10, .AutoSize = True, .DialogResult = DialogResult.OK}
-        Dim leave As New Button With {.Text = t.LicenseRequest11, .AutoSize = True, .DialogResult = DialogResult.Cancel}
+        Dim create As New Button With {.Text = t.LicenseRequest10, .DialogResult = DialogResult.OK}
+        Dim leave As New Button With {.Text = t.LicenseRequest11, .DialogResult = DialogResult.Cancel}
 
         AddWide(New Label With {.Text = t.LicenseRequest2, .AutoSize = True})
         AddEntry("CompanyName", t.LicenseRequest3, company)
