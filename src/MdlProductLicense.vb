@@ -314,12 +314,12 @@ Module MdlProductLicense
         End Try
     End Sub
 
-    Private Function AppIsRunning(ProcID As String) As Boolean
+    Private Function AppIsRunning(ProcessName As String) As Boolean
         Try
-            Dim ProDlg As Process() = System.Diagnostics.Process.GetProcessesByName(ProcID)
+            Dim Processes As Process() = System.Diagnostics.Process.GetProcessesByName(ProcessName)
             ' GetProcessesByName takes the process name without ".exe" and returns an empty array
             ' when no process matches, so this is False whenever PCDLRN is not running.
-            Return ProDlg?.Length > 0
+            Return Processes?.Length > 0
         Catch ex As Exception
             ' After an error, the False returned here also makes the caller show "has to be
             ' started", so the user sees two messages.
