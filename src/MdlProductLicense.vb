@@ -192,8 +192,6 @@ Module MdlProductLicense
     ''' before it starts.
     ''' </summary>
     Sub ReadAndShowSettings()
-        Dim IsRunning As Boolean = True
-
         Try
             Try
                 ' Only UnauthorizedAccessException ends the process here. Other errors from
@@ -208,10 +206,8 @@ Module MdlProductLicense
             ' in without one.
             If Not MsgAppInfo.FolderAlleUserSettings.EndsWith("\") Then MsgAppInfo.FolderAlleUserSettings += "\"
 
-            ' The Case IsRunning branch matches when AppIsRunning returns True, because IsRunning
-            ' is always True.
             Select Case AppIsRunning("PCDLRN")
-                Case IsRunning
+                Case True
                     ' Only the multi-part command line reaches this branch. With no arguments the
                     ' thread never starts, so sArgumente is never Nothing here.
                     If sArgumente.Length > 1 Then
