@@ -281,7 +281,7 @@ Module MdlProductLicense
         Try
             ' Any error from the library call is swallowed, and the returned licence data is not
             ' used.
-            Dim LicInfos As License.LicenseInfos = MyLicense.ShowLicenseInformations(MsgAppInfo)
+            MyLicense.ShowLicenseInformations(MsgAppInfo)
         Catch ex As Exception
 
         End Try
@@ -291,7 +291,7 @@ Module MdlProductLicense
         Try
             With MyLicense
                 ' Any error from the library call is swallowed, and the result is not checked.
-                Dim bResult As Boolean = .WriteLicenseRequestFile(MsgAppInfo)
+                .WriteLicenseRequestFile(MsgAppInfo)
             End With
         Catch ex As Exception
 
@@ -302,7 +302,7 @@ Module MdlProductLicense
         Try
             Dim NewLicense As New License
             With NewLicense
-                Dim bResult As Boolean = .ShowApplicationInfos(MsgAppInfo)
+                .ShowApplicationInfos(MsgAppInfo)
             End With
         Catch ex As Exception
 
