@@ -51,7 +51,7 @@ Module MdlProductLicense
 
             ' With no arguments nothing below runs: the process exits without a message and
             ' without writing a file.
-            Arguments = Command().ToString()
+            Arguments = Command()
             If Arguments.Trim <> "" Then
                 ' Parameters are separated by "|", not by spaces. For example,
                 ' 5|C|Title|25|PCDKP_NET_license.dat|C:\ProgramData\Contoso\|de|False gives 8
@@ -68,11 +68,11 @@ Module MdlProductLicense
                             ' Command holds the whole command line here, which equals args(0).
                             ' Text that is not an integer makes CInt throw, and Main ends in its
                             ' catch before the thread starts.
-                            .ApplicationMajorVersion = CInt(Command.ToString())
+                            .ApplicationMajorVersion = CInt(Command())
                             .LicenseOrLicenseRequestFile = "PCDKP_NET_license.dat"
                             .SoftwareCodeKey = 25
                             .CommentTitle = "Kugelplatten Programm"
-                            .FolderAlleUserSettings = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData).ToString & "\Contoso\"
+                            .FolderAlleUserSettings = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\Contoso\"
                         Case Else
                             .ApplicationMajorVersion = CInt(args(0))
                             If args.Length > 1 Then sCase = args(1)                             'Command to read the license or request a license file
@@ -88,7 +88,7 @@ Module MdlProductLicense
 
                     'More settings are done in the library
                     'Not visible on user interface
-                    If .FolderAlleUserSettings = String.Empty Then .FolderAlleUserSettings = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData).ToString & "\Contoso\"
+                    If .FolderAlleUserSettings = String.Empty Then .FolderAlleUserSettings = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\Contoso\"
                     OutPath = .FolderAlleUserSettings
                     ' OutPath is made to end with "\" so that file names can be appended to it.
                     If Not OutPath.EndsWith("\") Then OutPath += "\"
