@@ -40,7 +40,7 @@ Module MdlProductLicense
     Public MsgAppInfo As New License.MSGBoxComments_ApplicationInformations
     Private sArgumente As System.Array
     Private usedLang As New List(Of String)
-    Private MyThreadStartFormStart As New Thread(AddressOf ReadAndShowSettings)
+    Private ReadAndShowSettingsThread As Thread
 
     Sub Main()
         Try
@@ -174,8 +174,8 @@ Module MdlProductLicense
                     ' This new thread is a foreground thread, so the process keeps running after
                     ' Main returns, until ReadAndShowSettings has finished its dialogs and file
                     ' writes.
-                    MyThreadStartFormStart = New System.Threading.Thread(AddressOf ReadAndShowSettings)
-                    MyThreadStartFormStart.Start()
+                    ReadAndShowSettingsThread = New System.Threading.Thread(AddressOf ReadAndShowSettings)
+                    ReadAndShowSettingsThread.Start()
                 End With
 
             End If
